@@ -184,10 +184,11 @@ Public Class frmMain
 	End Sub
 
 	Private Sub cmdRmvSrcFile_Click(sender As Object, e As EventArgs) Handles cmdRmvSrcFile.Click
-		' Always removes the first selected item, because each removal changes SelectedItems.
+		' Always removes the last selected item, so that the indices of the other selected items
+		' stay valid (Mono does not shift the selection when an item is removed).
 		While lstSrcFiles.SelectedItems.Count > 0
 			'選択されたファイルをリストから削除する
-			lstSrcFiles.Items.Remove(lstSrcFiles.SelectedItems(0))
+			lstSrcFiles.Items.RemoveAt(lstSrcFiles.SelectedIndices(lstSrcFiles.SelectedIndices.Count - 1))
 		End While
 		'ボタン状態の更新
 		SetButtonStatus()
@@ -465,7 +466,7 @@ Public Class frmMain
 			ebwi.ProcessedLineCount += 1
 			' The abort flag is set on the UI thread and checked after each finished row. The
 			' strips are still composited after an abort.
-			If Thread.VolatileRead(fAbort) Then
+			If Volatile.Read(fAbort) Then
 				Exit For
 			End If
 		Next
@@ -477,6 +478,6 @@ Public Class frmMain
 
 	Private Sub cmdAbortProcess_Click(sender As Object, e As EventArgs) Handles cmdAbortProcess.Click
 		'中止フラグを立てる
-		Thread.VolatileWrite(fAbort, True)
+		Volatile.Write(fAbort, True)
 	End Sub
 End Class
