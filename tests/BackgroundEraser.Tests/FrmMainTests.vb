@@ -31,7 +31,7 @@ Public Class FrmMainTests
 	End Sub
 
 	''' <summary>Saves a Green image with one rectangle of another colour and lists it.</summary>
-	Private Function ListImage(name As String, width As Integer, height As Integer, subject As Rectangle, subjectColor As Color) As String
+	Private Sub ListImage(name As String, width As Integer, height As Integer, subject As Rectangle, subjectColor As Color)
 		Dim FileName As String = Path.Combine(SrcDir, name & ".png")
 		Using Bmp As New Bitmap(width, height), G As Graphics = Graphics.FromImage(Bmp)
 			G.Clear(Green)
@@ -40,8 +40,7 @@ Public Class FrmMainTests
 		End Using
 		Form.lstSrcFiles.Items.Add(FileName)
 		Form.lstSrcFiles.SelectedIndex = 0
-		Return FileName
-	End Function
+	End Sub
 
 	Private Function Output(name As String) As Bitmap
 		Return New Bitmap(Path.Combine(DstDir, name))
