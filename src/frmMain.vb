@@ -110,6 +110,8 @@ Public Class frmMain
 		End Select
 		e.Graphics.FillRectangle(BackGroundColor, e.Bounds)
 		e.Graphics.DrawString(MesageString, lstBackgroundColor.Font, MsgColor, e.Bounds)
+		MsgColor.Dispose()
+		BackGroundColor.Dispose()
 	End Sub
 
 	''' <summary>
@@ -175,7 +177,10 @@ Public Class frmMain
 	End Sub
 
 	Private Sub lstSrcFiles_Click(sender As Object, e As EventArgs) Handles lstSrcFiles.Click
-		ShowPreview()
+		' The list stays enabled during a run, so a click then, or on no entry, previews nothing.
+		If fProcessing = False AndAlso lstSrcFiles.SelectedItems.Count > 0 Then
+			ShowPreview()
+		End If
 	End Sub
 
 	Private Sub lstSrcFiles_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstSrcFiles.SelectedIndexChanged
@@ -251,6 +256,10 @@ Public Class frmMain
 				Info.DstFileName = DstFileName
 				Info.MaxThreads = Environment.ProcessorCount
 				EraseBackground(Info)
+				'中止されたら残りのファイルは処理しない
+				If fAbort = True Then
+					Exit For
+				End If
 			Next
 		Else
 			'現在選択されているファイルのみ処理する
@@ -325,17 +334,21 @@ Public Class frmMain
 				' 1290x600 in a 129x150 box gives min(0.1, 0.25) = 0.1, so the preview is 129x60.
 				PreviewBmp = New Bitmap(SrcBmp, CInt(SrcBmp.Width * ResizeRatio), CInt(SrcBmp.Height * ResizeRatio))
 			End If
+			SrcBmp.Dispose()
 
 			'プレビュー表示
+			Dim OldPreviewBmp As Image = picPreview.Image
 			picPreview.Image = PreviewBmp
+			If OldPreviewBmp IsNot Nothing Then
+				OldPreviewBmp.Dispose()
+			End If
 
 			ShowMessage(ei.SrcFileName, "画像を分割中")
 			'作業用BMP作成
 			Dim WorkerLineCount As Integer
 			' The last strip takes whatever rows the division leaves over. For example, a height
-			' of 11 with 4 threads gives 11/4 = 2.75, which rounds to 3, so the strips are rows
-			' 0-2, 3-5, 6-8 and 9-10.
-			WorkerLineCount = CInt(PreviewBmp.Height / ei.MaxThreads)
+			' of 11 with 4 threads gives 11 \ 4 = 2, so the strips are rows 0-1, 2-3, 4-5 and 6-10.
+			WorkerLineCount = PreviewBmp.Height \ ei.MaxThreads
 			barProgress.Maximum = PreviewBmp.Height
 			barProgress.Value = 0
 			barProgress.Visible = True
@@ -349,7 +362,9 @@ Public Class frmMain
 							  WorkerLineCount * i + WorkerLineCount - 1)
 				'分割した矩形をBMPに描画
 				ebwi(i).Bmp = New Bitmap(PreviewBmp.Width, ebwi(i).EndLine - ebwi(i).StartLine + 2, PixelFormat.Format32bppArgb)
-				Graphics.FromImage(ebwi(i).Bmp).DrawImage(PreviewBmp, 0, 0, Rectangle.FromLTRB(0, ebwi(i).StartLine, PreviewBmp.Width, ebwi(i).EndLine + 1), GraphicsUnit.Pixel)
+				Using G As Graphics = Graphics.FromImage(ebwi(i).Bmp)
+					G.DrawImage(PreviewBmp, 0, 0, Rectangle.FromLTRB(0, ebwi(i).StartLine, PreviewBmp.Width, ebwi(i).EndLine + 1), GraphicsUnit.Pixel)
+				End Using
 
 				' A disabled channel gets threshold 0, so any value above 0 passes. With a green
 				' background and GreenTh 150, the pixel (10,200,5) is whitened, but (0,200,5) is
@@ -397,19 +412,22 @@ Public Class frmMain
 			' in the result.
 			ShowMessage(ei.SrcFileName, "画像を合成中")
 
-			'赤く塗りつぶし
-			Graphics.FromImage(PreviewBmp).FillRectangle( _
-					New SolidBrush(Color.FromArgb(255, 0, 0)), 0, 0, PreviewBmp.Width, PreviewBmp.Height)
-			'処理済み部分を描画
-			For i = 0 To ei.MaxThreads - 1
-				Graphics.FromImage(PreviewBmp).DrawImage(ebwi(i).Bmp, _
-					0, ebwi(i).StartLine)
-			Next
+			Using G As Graphics = Graphics.FromImage(PreviewBmp), RedBrush As New SolidBrush(Color.FromArgb(255, 0, 0))
+				'赤く塗りつぶし
+				G.FillRectangle(RedBrush, 0, 0, PreviewBmp.Width, PreviewBmp.Height)
+				'処理済み部分を描画
+				For i = 0 To ei.MaxThreads - 1
+					G.DrawImage(ebwi(i).Bmp, _
+						0, ebwi(i).StartLine)
+					ebwi(i).Bmp.Dispose()
+				Next
+			End Using
 
 			'プレビューに表示
 			picPreview.Image = PreviewBmp
 
-			If ei.PreviewOnly = False Then
+			' An aborted image is only shown, not saved.
+			If ei.PreviewOnly = False AndAlso fAbort = False Then
 				ShowMessage(ei.DstFileName, "ファイルを保存中")
 				PreviewBmp.Save(ei.DstFileName, ei.ImageFormat)
 			End If
@@ -465,7 +483,7 @@ Public Class frmMain
 
 			ebwi.ProcessedLineCount += 1
 			' The abort flag is set on the UI thread and checked after each finished row. The
-			' strips are still composited after an abort.
+			' strips are still composited for the preview after an abort.
 			If Volatile.Read(fAbort) Then
 				Exit For
 			End If

@@ -141,8 +141,9 @@ Public Class FrmMainTests
 	End Sub
 
 	<Fact>
-	Public Sub AbortStopsTheRunEarly()
+	Public Sub AbortStopsTheRunEarlyAndSavesNothing()
 		ListImage("a", 1500, 1500, Rectangle.Empty, Green)
+		ListImage("b", 4, 4, Rectangle.Empty, Green)
 		Dim Status As String = Nothing
 		Dim ProgressShown As Boolean
 		Using T As New Timer With {.Interval = 50}
@@ -162,9 +163,11 @@ Public Class FrmMainTests
 		Assert.Equal("", Form.txtMessage.Text)
 		Assert.True(Form.cmdStartProcess.Enabled)
 		Assert.False(Form.cmdAbortProcess.Enabled)
-		Using Bmp As Bitmap = Output("a.png")
-			Assert.Equal(White, Bmp.GetPixel(0, 0).ToArgb())
-			Assert.Equal(Green.ToArgb(), Bmp.GetPixel(0, 1499).ToArgb())
-		End Using
+		' The part of a that was done is only shown, and b is not started.
+		Dim Shown As Bitmap = Form.picPreview.Image
+		Assert.Equal(New Size(1500, 1500), Shown.Size)
+		Assert.Equal(White, Shown.GetPixel(0, 0).ToArgb())
+		Assert.Equal(Green.ToArgb(), Shown.GetPixel(0, 1499).ToArgb())
+		Assert.Empty(Directory.GetFiles(DstDir))
 	End Sub
 End Class
