@@ -71,45 +71,45 @@ Public Class frmMain
 
     Private Sub lstBackgroundColor_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles lstBackgroundColor.DrawItem
 		'ComboBoxを自分で描画する
-		Dim MesageString As String
+		Dim MessageString As String
 		Dim MsgColor As Brush
 		Dim BackGroundColor As Brush
 		Select Case e.Index
 			Case 0 '赤
-				MesageString = "赤色"
+				MessageString = "赤色"
 				MsgColor = New SolidBrush(Color.White)
 				BackGroundColor = New SolidBrush(Color.FromArgb(255, 0, 0))
 			Case 1 '緑
-				MesageString = "緑色"
+				MessageString = "緑色"
 				MsgColor = New SolidBrush(Color.White)
 				BackGroundColor = New SolidBrush(Color.FromArgb(0, 255, 0))
 			Case 2 '黄
-				MesageString = "黄色"
+				MessageString = "黄色"
 				MsgColor = New SolidBrush(Color.Black)
 				BackGroundColor = New SolidBrush(Color.FromArgb(255, 255, 0))
 			Case 3 '青
-				MesageString = "青色"
+				MessageString = "青色"
 				MsgColor = New SolidBrush(Color.White)
 				BackGroundColor = New SolidBrush(Color.FromArgb(0, 0, 255))
 			Case 4 '紫
-				MesageString = "紫色"
+				MessageString = "紫色"
 				MsgColor = New SolidBrush(Color.White)
 				BackGroundColor = New SolidBrush(Color.FromArgb(255, 0, 255))
 			Case 5 '水
-				MesageString = "水色"
+				MessageString = "水色"
 				MsgColor = New SolidBrush(Color.Black)
 				BackGroundColor = New SolidBrush(Color.FromArgb(0, 255, 255))
 			Case 6 '白
-				MesageString = "白色"
+				MessageString = "白色"
 				MsgColor = New SolidBrush(Color.Black)
 				BackGroundColor = New SolidBrush(Color.FromArgb(255, 255, 255))
 			Case Else
-				MesageString = "不明"
+				MessageString = "不明"
 				MsgColor = New SolidBrush(e.ForeColor)
 				BackGroundColor = New SolidBrush(e.BackColor)
 		End Select
 		e.Graphics.FillRectangle(BackGroundColor, e.Bounds)
-		e.Graphics.DrawString(MesageString, lstBackgroundColor.Font, MsgColor, e.Bounds)
+		e.Graphics.DrawString(MessageString, lstBackgroundColor.Font, MsgColor, e.Bounds)
 		MsgColor.Dispose()
 		BackGroundColor.Dispose()
 	End Sub
