@@ -448,7 +448,7 @@ Public Class frmMain
 		'スレッド実行関数
 		Dim brightness As Integer
 
-		Dim NewColor As Color
+		Dim PixelColor As Color
 		Dim White As Color = Color.FromArgb(255, 255, 255)
 		Dim Sw As New Stopwatch()
 
@@ -460,24 +460,24 @@ Public Class frmMain
 
 		For y = 0 To ebwi.Bmp.Height - 1
 			For x = 0 To ebwi.Bmp.Width - 1
-				NewColor = ebwi.Bmp.GetPixel(x, y)
+				PixelColor = ebwi.Bmp.GetPixel(x, y)
 				'しきい値を超えていれば、像をきれいに消す
-				If (NewColor.R > ebwi.RedTh AndAlso _
-					NewColor.G > ebwi.GreenTh AndAlso _
-					NewColor.B > ebwi.BlueTh) Then
+				If (PixelColor.R > ebwi.RedTh AndAlso _
+					PixelColor.G > ebwi.GreenTh AndAlso _
+					PixelColor.B > ebwi.BlueTh) Then
 					'きれいに消す
 					ebwi.Bmp.SetPixel(x, y, White)
 				ElseIf (ebwi.GrayScale = True) Then
 					'そうでない場合は、グレースケール化（グレースケール指定時）
-					brightness = CInt(NewColor.R * 0.2) + _
-								 CInt(NewColor.G * 0.7) + _
-								 CInt(NewColor.B * 0.1)
+					brightness = CInt(PixelColor.R * 0.2) + _
+								 CInt(PixelColor.G * 0.7) + _
+								 CInt(PixelColor.B * 0.1)
 					' Each term is rounded separately. For white this gives 51 + 178 + 26 = 255,
 					' so brightness stays within 0 to 255 and the pixel is opaque.
 					ebwi.Bmp.SetPixel(x, y, Color.FromArgb(brightness, brightness, brightness))
 				Else
 					'そうでない場合は、元の色のまま
-					ebwi.Bmp.SetPixel(x, y, NewColor)
+					ebwi.Bmp.SetPixel(x, y, PixelColor)
 				End If
 			Next
 
