@@ -264,8 +264,6 @@ Public Class frmMain
 		Else
 			'現在選択されているファイルのみ処理する
 			SrcFileName = lstSrcFiles.SelectedItem
-			'出力ファイル名を決定
-			OutputFileName = Path.GetFileNameWithoutExtension(SrcFileName) & OutputFileExtension
 			Info.SrcFileName = SrcFileName
 			' A preview uses a single strip. A full run uses one strip per processor.
 			Info.MaxThreads = 1
